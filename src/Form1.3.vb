@@ -1,0 +1,228 @@
+Imports System.IO.Ports
+Imports System.Security.AccessControl
+Partial Public Class Form1
+    Inherits System.Windows.Forms.Form
+
+    Friend WithEvents Button1 As System.Windows.Forms.Button
+    Friend WithEvents Button3 As System.Windows.Forms.Button
+    Friend WithEvents TextBox10 As System.Windows.Forms.TextBox
+    Friend WithEvents CheckBox11 As System.Windows.Forms.CheckBox
+    Friend WithEvents TextBox13 As System.Windows.Forms.TextBox
+    Friend WithEvents TextBox16 As System.Windows.Forms.TextBox
+    Friend WithEvents TextBox17 As System.Windows.Forms.TextBox
+    Friend WithEvents TextBox15 As System.Windows.Forms.TextBox
+    Friend WithEvents TextBox14 As System.Windows.Forms.TextBox
+
+    ''' <summary>
+    ''' Up adds 100 with no ceiling. Down subtracts only while the value is above 100, so stepping
+    ''' down never takes a positive velocity to zero or below. CalcOnePoints runs after every key,
+    ''' arrow or not.
+    ''' </summary>
+    Private Sub TextBox13_KeyDown(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyEventArgs) Handles TextBox13.KeyDown
+        If e.KeyCode = Keys.Up Then
+            ' Val reads the leading number and gives 0 for text with none. Str puts a leading
+            ' space before non-negative results. Setting Text raises TextChanged, which marks the
+            ' result buttons.
+            TextBox13.Text = Str(Val(TextBox13.Text) + 100)
+        ElseIf e.KeyCode = Keys.Down And Val(TextBox13.Text) > 100 Then
+            TextBox13.Text = Str(Val(TextBox13.Text) - 100)
+        End If
+        CalcOnePoints()
+    End Sub
+    ''' <summary>
+    ''' This velocity marks the buttons whatever CheckBox11 says, while TextBox14, 15 and 16 mark
+    ''' them only when it is checked.
+    ''' </summary>
+    Private Sub TextBox13_TextChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles TextBox13.TextChanged
+        Button3.BackColor = Color.Yellow
+        Button1.BackColor = Color.Yellow
+    End Sub
+
+    Private Sub TextBox14_KeyDown(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyEventArgs) Handles TextBox14.KeyDown
+        If e.KeyCode = Keys.Up Then
+            TextBox14.Text = Str(Val(TextBox14.Text) + 100)
+        ElseIf e.KeyCode = Keys.Down And Val(TextBox14.Text) > 100 Then
+            TextBox14.Text = Str(Val(TextBox14.Text) - 100)
+        End If
+        CalcOnePoints()
+    End Sub
+    Private Sub TextBox14_TextChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles TextBox14.TextChanged
+        If CheckBox11.Checked = True Then
+            Button3.BackColor = Color.Yellow
+            Button1.BackColor = Color.Yellow
+        End If
+    End Sub
+
+    ''' <summary>
+    ''' Steps by 0.1 with the same floor rule, so Down does nothing once the value is 0.1 or less.
+    ''' </summary>
+    Private Sub TextBox15_KeyDown(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyEventArgs) Handles TextBox15.KeyDown
+        If e.KeyCode = Keys.Up Then
+            TextBox15.Text = Str(Val(TextBox15.Text) + 0.1)
+        ElseIf e.KeyCode = Keys.Down And Val(TextBox15.Text) > 0.1 Then
+            TextBox15.Text = Str(Val(TextBox15.Text) - 0.1)
+        End If
+        CalcOnePoints()
+    End Sub
+    Private Sub TextBox15_TextChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles TextBox15.TextChanged
+        If CheckBox11.Checked = True Then
+            Button3.BackColor = Color.Yellow
+            Button1.BackColor = Color.Yellow
+        End If
+    End Sub
+
+    Private Sub TextBox17_KeyDown(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyEventArgs) Handles TextBox17.KeyDown
+        If e.KeyCode = Keys.Up Then
+            TextBox17.Text = Str(Val(TextBox17.Text) + 100)
+        ElseIf e.KeyCode = Keys.Down And Val(TextBox17.Text) > 100 Then
+            TextBox17.Text = Str(Val(TextBox17.Text) - 100)
+        End If
+        CalcOnePoints()
+    End Sub
+    Private Sub TextBox17_TextChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles TextBox17.TextChanged
+        Button3.BackColor = Color.Yellow
+        Button1.BackColor = Color.Yellow
+    End Sub
+
+    Private Sub TextBox16_KeyDown(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyEventArgs) Handles TextBox16.KeyDown
+        If e.KeyCode = Keys.Up Then
+            TextBox16.Text = Str(Val(TextBox16.Text) + 0.1)
+        ElseIf e.KeyCode = Keys.Down And Val(TextBox16.Text) > 0.1 Then
+            TextBox16.Text = Str(Val(TextBox16.Text) - 0.1)
+        End If
+        CalcOnePoints()
+    End Sub
+    Private Sub TextBox16_TextChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles TextBox16.TextChanged
+        If CheckBox11.Checked = True Then
+            Button3.BackColor = Color.Yellow
+            Button1.BackColor = Color.Yellow
+        End If
+    End Sub
+
+    ''' <summary>
+    ''' Every probe preset sets TextBox14 to half of TextBox13, e.g. 3050 and 1525.
+    ''' </summary>
+    Private Sub K81ToolStripMenuItem_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles K81ToolStripMenuItem.Click
+        TextBox13.Text = "3050"
+        TextBox14.Text = "1525"
+        TextBox15.Text = "6.2"
+    End Sub
+
+    Private Sub K83ToolStripMenuItem_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles K83ToolStripMenuItem.Click
+        TextBox13.Text = "5480"
+        TextBox14.Text = "2740"
+        TextBox15.Text = "4.5"
+    End Sub
+
+    Private Sub K85ToolStripMenuItem_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles K85ToolStripMenuItem.Click
+        TextBox13.Text = "3350"
+        TextBox14.Text = "1675"
+        TextBox15.Text = "5.7"
+    End Sub
+
+    Private Sub F100ToolStripMenuItem_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles F100ToolStripMenuItem.Click
+        TextBox13.Text = "3260"
+        TextBox14.Text = "1630"
+        TextBox15.Text = "5.7"
+    End Sub
+
+    Private Sub M1PTToolStripMenuItem_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles M1PTToolStripMenuItem.Click
+        TextBox13.Text = "4260"
+        TextBox14.Text = "2130"
+        TextBox15.Text = "7.6"
+    End Sub
+
+    Private Sub C3PZTToolStripMenuItem_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles C3PZTToolStripMenuItem.Click
+        TextBox13.Text = "4920"
+        TextBox14.Text = "2460"
+        TextBox15.Text = "7.6"
+    End Sub
+
+    Private Sub LTToolStripMenuItem_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles LTToolStripMenuItem.Click
+        TextBox13.Text = "2000"
+        TextBox14.Text = "1000"
+        TextBox15.Text = "5"
+    End Sub
+
+    Private Sub PVCDNVacToolStripMenuItem_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles PVCDNVacToolStripMenuItem.Click
+        TextBox13.Text = "2500"
+        TextBox14.Text = "1250"
+        TextBox15.Text = "1.2"
+    End Sub
+
+    Private Sub パイレックスガラスToolStripMenuItem_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
+        TextBox16.Text = "5564"
+        TextBox17.Text = "2.3"
+    End Sub
+
+    ''' <summary>
+    ''' With this preset and K81, the longitudinal critical angle is asin(1500 / 3050), about 29.5
+    ''' degrees.
+    ''' </summary>
+    Private Sub 水50ToolStripMenuItem_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles 水50ToolStripMenuItem.Click
+        TextBox16.Text = "1"
+        TextBox17.Text = "1500"
+    End Sub
+
+    Private Sub 空気ToolStripMenuItem_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
+        TextBox16.Text = "331"
+        TextBox17.Text = "0.0013"
+    End Sub
+
+    Private Sub コンクリートToolStripMenuItem_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
+        TextBox16.Text = "4000"
+        TextBox17.Text = "2.4"
+    End Sub
+
+    Private Sub 軟質ゴムToolStripMenuItem_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
+        TextBox16.Text = "480"
+        TextBox17.Text = "1.2"
+    End Sub
+
+    ''' <summary>
+    ''' The box decides whether TextBox14, 15 and 16 mark the buttons, so toggling it marks both
+    ''' buttons and recomputes at once.
+    ''' </summary>
+    Private Sub CheckBox11_CheckedChanged(ByVal sender As Object, ByVal e As System.EventArgs) Handles CheckBox11.CheckedChanged
+        Button3.BackColor = Color.Yellow
+        Button1.BackColor = Color.Yellow
+        CalcOnePoints()
+    End Sub
+
+    ''' <summary>
+    ''' Converts the arcsine from radians to degrees. Math.Asin returns NaN when the ratio exceeds
+    ''' 1, that is, when the medium velocity is above the probe velocity and no critical angle
+    ''' exists.
+    ''' </summary>
+    Private Sub Button6_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
+        '臨界角を計算
+        TextBox10.Text = 180 / Math.PI * Math.Asin(ValueOfTwoStrings(TextBox17.Text) / ValueOfTwoStrings(TextBox13.Text))
+    End Sub
+
+    ''' <summary>
+    ''' Same as the longitudinal case but with the shear velocity. 1500 against 1525 gives about
+    ''' 79.6 degrees.
+    ''' </summary>
+    Private Sub Button7_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
+        '横波の臨界角を計算
+        TextBox10.Text = 180 / Math.PI * Math.Asin(ValueOfTwoStrings(TextBox17.Text) / ValueOfTwoStrings(TextBox14.Text))
+    End Sub
+
+    Private Sub ヘルプToolStripMenuItem_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles ヘルプToolStripMenuItem.Click
+
+    End Sub
+
+    Private Sub ToolTip1_Popup(ByVal sender As System.Object, ByVal e As System.Windows.Forms.PopupEventArgs)
+    End Sub
+
+    Private Sub RadioButton15_CheckedChanged(ByVal sender As Object, ByVal e As System.EventArgs)
+        Button3.BackColor = Color.Yellow
+        Button1.BackColor = Color.Yellow
+        CalcOnePoints()
+    End Sub
+
+    Private Sub ToolStripMenuItem7_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
+        WaveSave("REC")
+    End Sub
+
+End Class
