@@ -615,4 +615,70 @@ Partial Public Class Form1
 
     End Sub
 
+    ''' <summary>
+    ''' "COS" or "SIN", the source shape that RadioButton14 / RadioButton15 choose.
+    ''' </summary>
+    Public Function setMode() As String
+        If RadioButton15.Checked Then Return "SIN"
+        Return "COS"
+    End Function
+
+    ''' <summary>
+    ''' The number in the text as Val reads it, after full-width (two-byte) characters are narrowed,
+    ''' so "３０５０" gives 3050 and text with no number gives 0.
+    ''' </summary>
+    Public Function ValueOfTwoStrings(ByVal s As String) As Double
+        Dim sNarrow As String = ""
+        For Each c As Char In s
+            If c >= ChrW(&HFF01) And c <= ChrW(&HFF5E) Then c = ChrW(AscW(c) - &HFEE0)
+            sNarrow &= c
+        Next
+        Return Val(sNarrow)
+    End Function
+
+    ''' <summary>
+    ''' Builds the source wave from the inputs, runs CalcReceiveWave with the chosen model and
+    ''' draws both waves.
+    ''' </summary>
+    Public Sub CalcOnePoints()
+        Dim sMode As String
+        Dim aMax As Double
+
+        iWavelength = CInt(ValueOfTwoStrings(TextBox5.Text))
+        iXtalThickness = CInt(ValueOfTwoStrings(TextBox6.Text))
+        ReDim SourceWave(iWavelength)
+        ReDim ReceiveWave(iReceiveDataMax)
+        For i As Integer = 0 To iWavelength - 1
+            If setMode() = "COS" Then
+                SourceWave(i) = 1 - Cos(2 * PI * i / iWavelength)
+            Else
+                SourceWave(i) = Sin(2 * PI * i / iWavelength)
+            End If
+        Next i
+        CalcFIRfilter(CInt(ValueOfTwoStrings(TextBox8.Text)), iWavelength, iWaveResolution, SourceWave)
+        If CheckBox10.Checked Then CalcDiffFilter(CInt(ValueOfTwoStrings(TextBox7.Text)), iWavelength, iWaveResolution, SourceWave)
+
+        sMode = If(CheckBox11.Checked, "y", "n") & If(CheckBox1.Checked, "d", "n") & If(CheckBox2.Checked, "i", "n") & ComboBox1.Text
+        aMax = CalcReceiveWave(sMode, ComboBox2.Text, iWavelength, iWaveResolution, _
+                               ValueOfTwoStrings(TextBox1.Text), ValueOfTwoStrings(TextBox2.Text), ValueOfTwoStrings(TextBox3.Text), _
+                               ValueOfTwoStrings(TextBox4.Text) / 180 * PI, ValueOfTwoStrings(TextBox17.Text), ValueOfTwoStrings(TextBox16.Text), _
+                               ValueOfTwoStrings(TextBox13.Text), ValueOfTwoStrings(TextBox14.Text), ValueOfTwoStrings(TextBox15.Text), _
+                               SourceWave, ReceiveWave)
+        DispSourceWave()
+        DispReceiveWave(Format(aMax, "0.0000"))
+        Button1.BackColor = SystemColors.Control
+    End Sub
+
+    ''' <summary>
+    ''' "REC" writes the received wave, one "index,value" line a sample, to REC.csv in the current
+    ''' folder.
+    ''' </summary>
+    Public Sub WaveSave(ByVal kind As String)
+        Using sw As New IO.StreamWriter(kind & ".csv")
+            For i As Integer = 0 To iCurrentReceiveDataNumber
+                sw.WriteLine(i & "," & ReceiveWave(i))
+            Next i
+        End Using
+    End Sub
+
 End Class
