@@ -92,9 +92,8 @@ Partial Public Class Form1
         t3 = Abs(t4 - t5)
 
         distM = MAX(L * ((1 / Cos(t)) - 1), L * ((1 / Cos(t1)) - 1))
-        ' Delay of the farther edge. distM is rounded to whole units before it is scaled, and k
-        ' sets how far past iWavelength the later loops run.
-        k = CInt(distM) * iWaveResolution + 1 '遅延量が最大
+        ' Delay of the farther edge in samples; k sets how far past iWavelength the later loops run.
+        k = CInt(distM * iWaveResolution) + 1 '遅延量が最大
         ' The cleared range also covers iXtalThickness samples for the thickness sum.
         iCurrentReceiveDataNumber = iWavelength - 1 + k + iXtalThickness
         For i = 0 To iCurrentReceiveDataNumber
