@@ -1,0 +1,111 @@
+Imports System.IO
+Imports System.Reflection
+Imports System.Windows.Forms
+Imports Xunit
+Imports 受信特性
+
+<Assembly: CollectionBehavior(DisableTestParallelization:=True)>
+
+Public Class Form1Tests
+
+    Private Shared Function NewForm() As Form1
+        Dim f As New Form1()
+        f.Show()
+        Return f
+    End Function
+
+    Private Shared Function CosWave() As Double()
+        Dim w(50) As Double
+        For i = 0 To 49
+            w(i) = 1 - Math.Cos(2 * Math.PI * i / 50)
+        Next
+        Return w
+    End Function
+
+    ' L = 30, D = 10, H = 0, the angle limit 90 degrees and K81 in water: the window's start values.
+    Private Shared Function Peak(f As Form1, mode As String, peekMode As String, Optional rw As Double = 1) As Double
+        Dim data(12000) As Double
+        Return f.CalcReceiveWave(mode, peekMode, 50, 50, 30, 10, 0, Math.PI / 2, 1500, rw, 3050, 1525, 6.2, CosWave(), data)
+    End Function
+
+    Private Shared Sub PressKey(box As TextBox, key As Keys)
+        GetType(Control).GetMethod("OnKeyDown", BindingFlags.NonPublic Or BindingFlags.Instance).Invoke(box, {New KeyEventArgs(key)})
+    End Sub
+
+    <Fact>
+    Public Sub OnePointComputesTheReceivedWaveThatWaveSaveWrites()
+        Dim old = Environment.CurrentDirectory
+        Environment.CurrentDirectory = Directory.CreateDirectory(Path.Combine(Path.GetTempPath(), Path.GetRandomFileName())).FullName
+        Try
+            Using f = NewForm()
+                f.Button1.PerformClick()
+                Assert.NotEqual(Drawing.Color.Yellow, f.Button1.BackColor)
+                f.ToolStripMenuItem7.PerformClick()
+                Dim lines = File.ReadAllLines("REC.csv")
+                Assert.Equal("0,0", lines(0))
+                Dim values = lines.Select(Function(l) Double.Parse(l.Split(","c)(1))).ToArray()
+                Assert.Equal(Peak(f, "nnnCircle2D", "POS."), values.Max(), 6)
+            End Using
+        Finally
+            Environment.CurrentDirectory = old
+        End Try
+    End Sub
+
+    <Fact>
+    Public Sub ProbePresetSetsTheProbeBoxes()
+        Using f = NewForm()
+            f.K83ToolStripMenuItem.PerformClick()
+            Assert.Equal({"5480", "2740", "4.5"}, {f.TextBox13.Text, f.TextBox14.Text, f.TextBox15.Text})
+        End Using
+    End Sub
+
+    <Fact>
+    Public Sub UpDownStepsTheVelocityAndStopsAtTheFloor()
+        Using f = NewForm()
+            f.TextBox13.Text = "150"
+            PressKey(f.TextBox13, Keys.Down)
+            Assert.Equal(50, Val(f.TextBox13.Text))
+            PressKey(f.TextBox13, Keys.Down)
+            Assert.Equal(50, Val(f.TextBox13.Text))
+            PressKey(f.TextBox13, Keys.Up)
+            Assert.Equal(150, Val(f.TextBox13.Text))
+            Assert.NotEqual(Drawing.Color.Yellow, f.Button1.BackColor)
+        End Using
+    End Sub
+
+    <Fact>
+    Public Sub ValueOfTwoStringsReadsFullWidthDigits()
+        Using f As New Form1()
+            Assert.Equal(3050.5, f.ValueOfTwoStrings("３０５０．５"))
+            Assert.Equal(0, f.ValueOfTwoStrings("ａｂｃ"))
+        End Using
+    End Sub
+
+    <Fact>
+    Public Sub CalcTllAtNormalIncidenceIsFourTimesTheImpedanceRatio()
+        ' At AB = 0 every angle is 0, Tll = Rw Vw / (R VL) = 0.25 and the result is 4 / 0.25² × 1000 / 4000 = 16.
+        Using f As New Form1()
+            Assert.Equal(16, f.calcTll(0, 1000, 2000, 2, 1000, 1), 9)
+        End Using
+    End Sub
+
+    <Fact>
+    Public Sub ReceiveWaveModelsOptionsAndPeakModes()
+        Using f = NewForm()
+            Dim circle2D = Peak(f, "nnnCircle2D", "POS.")
+            Assert.InRange(circle2D, 0.1, 100)
+            Assert.InRange(Peak(f, "nnnRect3D", "POS."), 0.1, 100)
+            ' A 1 - cos source never goes below zero; the difference ("d") makes it bipolar.
+            Assert.Equal(0, Peak(f, "nnnCircle2D", "NEG."))
+            Assert.Equal(circle2D, Peak(f, "nnnCircle2D", "FULL"))
+            Assert.True(Peak(f, "ndnCircle2D", "NEG.") < 0)
+            ' Only the "y" formula weighs the medium's density.
+            Assert.Equal(circle2D, Peak(f, "nnnCircle2D", "POS.", 2))
+            Assert.NotEqual(Peak(f, "ynnCircle2D", "POS."), Peak(f, "ynnCircle2D", "POS.", 2))
+            ' The thickness sum ("i") adds iXtalThickness + 1 samples and divides by iXtalThickness (10).
+            f.Button1.PerformClick()
+            Assert.InRange(Peak(f, "nniCircle2D", "POS.") / circle2D, 1.1, 1.2)
+        End Using
+    End Sub
+
+End Class
