@@ -295,6 +295,7 @@ Partial Public Class Form1
 
                 For rai = t1 To t Step dT
                     If rai < Alpha2 And rai > -Alpha2 Then
+                        aTehta = Atan(Sqrt(D * D / 4 - (L * (Tan(rai) - Tan(t2))) ^ 2) / L)
                         For fai = t5 To t4 Step dist
 
                             If fai < Alpha2 And fai > -Alpha2 And fai < aTehta And fai > -aTehta Then

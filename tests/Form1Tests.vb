@@ -108,4 +108,11 @@ Public Class Form1Tests
         End Using
     End Sub
 
+    <Fact>
+    Public Sub Circle3DLiesInsideRect3D()
+        Using f = NewForm()
+            Assert.InRange(Peak(f, "nnnCircle3D", "POS."), 0.01, Peak(f, "nnnRect3D", "POS.") * 0.99)
+        End Using
+    End Sub
+
 End Class
