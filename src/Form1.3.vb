@@ -150,9 +150,9 @@ Partial Public Class Form1
         TextBox15.Text = "1.2"
     End Sub
 
-    Private Sub パイレックスガラスToolStripMenuItem_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
-        TextBox16.Text = "5564"
-        TextBox17.Text = "2.3"
+    Private Sub パイレックスガラスToolStripMenuItem_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles パイレックスガラスToolStripMenuItem.Click
+        TextBox17.Text = "5564"
+        TextBox16.Text = "2.3"
     End Sub
 
     ''' <summary>
@@ -164,19 +164,19 @@ Partial Public Class Form1
         TextBox17.Text = "1500"
     End Sub
 
-    Private Sub 空気ToolStripMenuItem_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
-        TextBox16.Text = "331"
-        TextBox17.Text = "0.0013"
+    Private Sub 空気ToolStripMenuItem_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles 空気ToolStripMenuItem.Click
+        TextBox17.Text = "331"
+        TextBox16.Text = "0.0013"
     End Sub
 
-    Private Sub コンクリートToolStripMenuItem_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
-        TextBox16.Text = "4000"
-        TextBox17.Text = "2.4"
+    Private Sub コンクリートToolStripMenuItem_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles コンクリートToolStripMenuItem.Click
+        TextBox17.Text = "4000"
+        TextBox16.Text = "2.4"
     End Sub
 
-    Private Sub 軟質ゴムToolStripMenuItem_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
-        TextBox16.Text = "480"
-        TextBox17.Text = "1.2"
+    Private Sub 軟質ゴムToolStripMenuItem_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles 軟質ゴムToolStripMenuItem.Click
+        TextBox17.Text = "480"
+        TextBox16.Text = "1.2"
     End Sub
 
     ''' <summary>
@@ -194,7 +194,7 @@ Partial Public Class Form1
     ''' 1, that is, when the medium velocity is above the probe velocity and no critical angle
     ''' exists.
     ''' </summary>
-    Private Sub Button6_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub Button6_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Button6.Click
         '臨界角を計算
         TextBox10.Text = 180 / Math.PI * Math.Asin(ValueOfTwoStrings(TextBox17.Text) / ValueOfTwoStrings(TextBox13.Text))
     End Sub
@@ -203,7 +203,7 @@ Partial Public Class Form1
     ''' Same as the longitudinal case but with the shear velocity. 1500 against 1525 gives about
     ''' 79.6 degrees.
     ''' </summary>
-    Private Sub Button7_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub Button7_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Button7.Click
         '横波の臨界角を計算
         TextBox10.Text = 180 / Math.PI * Math.Asin(ValueOfTwoStrings(TextBox17.Text) / ValueOfTwoStrings(TextBox14.Text))
     End Sub

@@ -115,4 +115,24 @@ Public Class Form1Tests
         End Using
     End Sub
 
+    <Fact>
+    Public Sub CriticalAnglesOfK81InWater()
+        Using f = NewForm()
+            f.水50ToolStripMenuItem.PerformClick()
+            f.K81ToolStripMenuItem.PerformClick()
+            f.Button6.PerformClick()
+            Assert.Equal(29.5, CDbl(f.TextBox10.Text), 1)
+            f.Button7.PerformClick()
+            Assert.Equal(79.6, CDbl(f.TextBox10.Text), 1)
+        End Using
+    End Sub
+
+    <Fact>
+    Public Sub MediumPresetSetsVelocityAndDensity()
+        Using f = NewForm()
+            f.パイレックスガラスToolStripMenuItem.PerformClick()
+            Assert.Equal({"5564", "2.3"}, {f.TextBox17.Text, f.TextBox16.Text})
+        End Using
+    End Sub
+
 End Class
