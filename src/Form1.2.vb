@@ -641,7 +641,6 @@ Partial Public Class Form1
     ''' draws both waves.
     ''' </summary>
     Public Sub CalcOnePoints()
-        Dim sMode As String
         Dim aMax As Double
 
         iWavelength = CInt(ValueOfTwoStrings(TextBox5.Text))
@@ -658,16 +657,25 @@ Partial Public Class Form1
         CalcFIRfilter(CInt(ValueOfTwoStrings(TextBox8.Text)), iWavelength, iWaveResolution, SourceWave)
         If CheckBox10.Checked Then CalcDiffFilter(CInt(ValueOfTwoStrings(TextBox7.Text)), iWavelength, iWaveResolution, SourceWave)
 
-        sMode = If(CheckBox11.Checked, "y", "n") & If(CheckBox1.Checked, "d", "n") & If(CheckBox2.Checked, "i", "n") & ComboBox1.Text
-        aMax = CalcReceiveWave(sMode, ComboBox2.Text, iWavelength, iWaveResolution, _
-                               ValueOfTwoStrings(TextBox1.Text), ValueOfTwoStrings(TextBox2.Text), ValueOfTwoStrings(TextBox3.Text), _
-                               ValueOfTwoStrings(TextBox4.Text) / 180 * PI, ValueOfTwoStrings(TextBox17.Text), ValueOfTwoStrings(TextBox16.Text), _
-                               ValueOfTwoStrings(TextBox13.Text), ValueOfTwoStrings(TextBox14.Text), ValueOfTwoStrings(TextBox15.Text), _
-                               SourceWave, ReceiveWave)
+        aMax = CalcReceiveWaveAt(ValueOfTwoStrings(TextBox1.Text), ValueOfTwoStrings(TextBox3.Text), ReceiveWave)
         DispSourceWave()
         DispReceiveWave(Format(aMax, "0.0000"))
         Button1.BackColor = SystemColors.Control
     End Sub
+
+    ''' <summary>
+    ''' CalcReceiveWave at distance L and offset H, with the model, options, peak mode and every
+    ''' other input from the window.
+    ''' </summary>
+    Public Function CalcReceiveWaveAt(ByVal L As Double, ByVal H As Double, ByVal data() As Double) As Double
+        Dim sMode As String
+
+        sMode = If(CheckBox11.Checked, "y", "n") & If(CheckBox1.Checked, "d", "n") & If(CheckBox2.Checked, "i", "n") & ComboBox1.Text
+        CalcReceiveWaveAt = CalcReceiveWave(sMode, ComboBox2.Text, iWavelength, iWaveResolution, L, ValueOfTwoStrings(TextBox2.Text), H, _
+                               ValueOfTwoStrings(TextBox4.Text) / 180 * PI, ValueOfTwoStrings(TextBox17.Text), ValueOfTwoStrings(TextBox16.Text), _
+                               ValueOfTwoStrings(TextBox13.Text), ValueOfTwoStrings(TextBox14.Text), ValueOfTwoStrings(TextBox15.Text), _
+                               SourceWave, data)
+    End Function
 
     ''' <summary>
     ''' "REC" writes the received wave, one "index,value" line a sample, to REC.csv in the current

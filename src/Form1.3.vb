@@ -14,6 +14,12 @@ Partial Public Class Form1
     Friend WithEvents TextBox14 As System.Windows.Forms.TextBox
 
     ''' <summary>
+    ''' The map's peaks, DataP(row, column) from maxDataPos and DataN from maxDataNeg.
+    ''' </summary>
+    Friend DataP(,), DataN(,) As Double
+    Private MouseX, MouseY As Integer
+
+    ''' <summary>
     ''' Up adds 100 with no ceiling. Down subtracts only while the value is above 100, so stepping
     ''' down never takes a positive velocity to zero or below. CalcOnePoints runs after every key,
     ''' arrow or not.
@@ -227,6 +233,61 @@ Partial Public Class Form1
 
     Private Sub Button1_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Button1.Click
         CalcOnePoints()
+    End Sub
+
+    ''' <summary>
+    ''' The map: the peak of the received wave over columns of distance L (L pitch × (i + 1)) and
+    ''' rows of lateral offset H (H pitch × (j - rows / 2)), drawn under the two waves in the view
+    ''' that RadioButton1 (2D), RadioButton2 (3D) or RadioButton3 (3D line) chooses. The received
+    ''' wave and what WaveSave writes stay the one-point wave.
+    ''' </summary>
+    Private Sub Button3_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Button3.Click
+        Dim i, j, iColumns, iRows, iOnePoint, Dia As Integer
+        Dim Lpitch, Hpitch, Ystart, Yheight, Yscale, N As Single
+
+        CalcOnePoints()
+        iOnePoint = iCurrentReceiveDataNumber
+        iColumns = CInt(ValueOfTwoStrings(TextBox9.Text))
+        iRows = CInt(ValueOfTwoStrings(TextBox12.Text))
+        Lpitch = CSng(ValueOfTwoStrings(TextBox11.Text))
+        Hpitch = CSng(ValueOfTwoStrings(TextBox18.Text))
+        ReDim DataP(iRows, iColumns), DataN(iRows, iColumns)
+        Dim wave(iReceiveDataMax) As Double
+        For i = 0 To iColumns - 1
+            For j = 0 To iRows
+                CalcReceiveWaveAt(Lpitch * (i + 1), Hpitch * (j - iRows / 2), wave)
+                DataP(j, i) = maxDataPos
+                DataN(j, i) = maxDataNeg
+            Next j
+        Next i
+        iCurrentReceiveDataNumber = iOnePoint
+
+        ' The two rows of the graph area under the source and received waves.
+        Yheight = CSng((Me.Height - GroupBox1.Top - GroupBox1.Height - 42) / 3)
+        Ystart = GroupBox1.Top + GroupBox1.Height + 6 + Yheight
+        Yheight = 2 * Yheight - 4
+        Yscale = CSng(20 / NumericUpDown1.Value)
+        Dia = CInt(ValueOfTwoStrings(TextBox2.Text) / Hpitch)
+        N = CSng(ValueOfTwoStrings(TextBox1.Text) / Lpitch - 1)
+        If RadioButton1.Checked Then
+            GraphWrite2D(ComboBox2.Text, 2, Ystart, Me.Width - 20, Yheight, iRows, iColumns, 0, 2, 0, Yscale, ValueOfTwoStrings(TextBox21.Text), _
+                         Dia, N, ValueOfTwoStrings(TextBox19.Text), ValueOfTwoStrings(TextBox20.Text), DataP, DataN, MouseX, MouseY)
+        ElseIf RadioButton2.Checked Then
+            GraphWrite3D(ComboBox2.Text, 2, Ystart, Me.Width - 20, Yheight, iRows, iColumns, 0, 2, 0, Yscale, ValueOfTwoStrings(TextBox21.Text), _
+                         ValueOfTwoStrings(TextBox22.Text), Dia, N, ValueOfTwoStrings(TextBox19.Text), ValueOfTwoStrings(TextBox20.Text), DataP, DataN, MouseX, MouseY)
+        Else
+            GraphWrite3DL(ComboBox2.Text, 2, Ystart, Me.Width - 20, Yheight, iRows, iColumns, 0, 2, 0, Yscale, ValueOfTwoStrings(TextBox21.Text), _
+                          ValueOfTwoStrings(TextBox22.Text), Dia, N, ValueOfTwoStrings(TextBox19.Text), ValueOfTwoStrings(TextBox20.Text), DataP, DataN, MouseX, MouseY)
+        End If
+        Button3.BackColor = SystemColors.Control
+    End Sub
+
+    ''' <summary>
+    ''' The last click on the form is the detector cross of the next map.
+    ''' </summary>
+    Private Sub Form1_MouseDown(ByVal sender As Object, ByVal e As System.Windows.Forms.MouseEventArgs) Handles Me.MouseDown
+        MouseX = e.X
+        MouseY = e.Y
     End Sub
 
 End Class

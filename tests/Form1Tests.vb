@@ -32,23 +32,28 @@ Public Class Form1Tests
         GetType(Control).GetMethod("OnKeyDown", BindingFlags.NonPublic Or BindingFlags.Instance).Invoke(box, {New KeyEventArgs(key)})
     End Sub
 
-    <Fact>
-    Public Sub OnePointComputesTheReceivedWaveThatWaveSaveWrites()
+    ' What ToolStripMenuItem7 (WaveSave "REC") writes, read from a new folder.
+    Private Shared Function SavedWave(f As Form1) As String()
         Dim old = Environment.CurrentDirectory
         Environment.CurrentDirectory = Directory.CreateDirectory(Path.Combine(Path.GetTempPath(), Path.GetRandomFileName())).FullName
         Try
-            Using f = NewForm()
-                f.Button1.PerformClick()
-                Assert.NotEqual(Drawing.Color.Yellow, f.Button1.BackColor)
-                f.ToolStripMenuItem7.PerformClick()
-                Dim lines = File.ReadAllLines("REC.csv")
-                Assert.Equal("0,0", lines(0))
-                Dim values = lines.Select(Function(l) Double.Parse(l.Split(","c)(1))).ToArray()
-                Assert.Equal(Peak(f, "nnnCircle2D", "POS."), values.Max(), 6)
-            End Using
+            f.ToolStripMenuItem7.PerformClick()
+            Return File.ReadAllLines("REC.csv")
         Finally
             Environment.CurrentDirectory = old
         End Try
+    End Function
+
+    <Fact>
+    Public Sub OnePointComputesTheReceivedWaveThatWaveSaveWrites()
+        Using f = NewForm()
+            f.Button1.PerformClick()
+            Assert.NotEqual(Drawing.Color.Yellow, f.Button1.BackColor)
+            Dim lines = SavedWave(f)
+            Assert.Equal("0,0", lines(0))
+            Dim values = lines.Select(Function(l) Double.Parse(l.Split(","c)(1))).ToArray()
+            Assert.Equal(Peak(f, "nnnCircle2D", "POS."), values.Max(), 6)
+        End Using
     End Sub
 
     <Fact>
@@ -132,6 +137,40 @@ Public Class Form1Tests
         Using f = NewForm()
             f.パイレックスガラスToolStripMenuItem.PerformClick()
             Assert.Equal({"5564", "2.3"}, {f.TextBox17.Text, f.TextBox16.Text})
+        End Using
+    End Sub
+
+    <Fact>
+    Public Sub MapScansDistanceAndOffsetAndKeepsTheOnePointWave()
+        Using f = NewForm()
+            f.Button1.PerformClick()
+            Dim onePoint = SavedWave(f)
+            f.Button3.PerformClick()
+            Assert.Equal(onePoint, SavedWave(f))
+            Assert.NotEqual(Drawing.Color.Yellow, f.Button3.BackColor)
+            ' Column 5 is L = 5 × 6 = 30 and row 10 is H = 0: the one point.
+            Assert.Equal(Peak(f, "nnnCircle2D", "POS."), f.DataP(10, 5), 9)
+            Assert.True(f.DataP(10, 5) > f.DataP(0, 5))
+            Assert.NotEqual(f.DataP(10, 0), f.DataP(10, 19))
+        End Using
+    End Sub
+
+    <Fact>
+    Public Sub MapRowsMirrorInHAndEveryViewDrawsThem()
+        Using f = NewForm()
+            f.CheckBox1.Checked = True
+            f.TextBox20.Text = "2"
+            f.CheckBox5.Checked = True
+            f.RadioButton5.Checked = True
+            For Each view In {f.RadioButton1, f.RadioButton2, f.RadioButton3}
+                view.Checked = True
+                f.Button3.PerformClick()
+            Next
+            For j = 0 To 20
+                Assert.Equal(f.DataP(j, 3), f.DataP(20 - j, 3), 6)
+            Next
+            ' With the difference ("d") the wave is bipolar and DataN keeps its negative peak.
+            Assert.True(f.DataN(10, 3) < 0)
         End Using
     End Sub
 
