@@ -92,8 +92,11 @@ Partial Public Class Form1
         t3 = Abs(t4 - t5)
 
         distM = MAX(L * ((1 / Cos(t)) - 1), L * ((1 / Cos(t1)) - 1))
-        ' Delay of the farther edge in samples; k sets how far past iWavelength the later loops run.
-        k = CInt(distM * iWaveResolution) + 1 '遅延量が最大
+        ' The 3D models delay by Cos(rai) × Cos(fai), with fai up to t4, so their corners arrive later.
+        If InStr(Mode4, "3D") > 0 Then distM = MAX(L * ((1 / (Cos(t) * Cos(t4))) - 1), L * ((1 / (Cos(t1) * Cos(t4))) - 1))
+        ' Delay of the farthest ray in samples; k sets how far past iWavelength the later loops run,
+        ' within the buffer.
+        k = Min(CInt(distM * iWaveResolution) + 1, iReceiveDataMax - iWavelength - iXtalThickness) '遅延量が最大
         ' The cleared range also covers iXtalThickness samples for the thickness sum.
         iCurrentReceiveDataNumber = iWavelength - 1 + k + iXtalThickness
         For i = 0 To iCurrentReceiveDataNumber
@@ -127,9 +130,9 @@ Partial Public Class Form1
                         If Mode1 = "y" Then
                             'Original Program
                             If (alfa < 1) Then
-                                Den = (Vt / Vl) ^ 2 * Sin(2 * rr) * Sin(2 * rao) + Sin(2 * rao) ^ 2 + Rw * Vw / R / Vl * Cos(rr) / Cos(rai)
+                                Den = (Vt / Vl) ^ 2 * Sin(2 * rr) * Sin(2 * rao) + Cos(2 * rao) ^ 2 + Rw * Vw / R / Vl * Cos(rr) / Cos(rai)
                                 beta = 4 / Den / Den * Rw * Vw * Cos(rr) * Cos(2 * rao) ^ 2   'tx12
-                                beta *= 0.2 * Cos(rai) / R / Vl / Cos(rai)
+                                beta *= 0.2 * Cos(rr) / R / Vl / Cos(rai)
                             Else
                                 beta = 0 'X0
                             End If
@@ -171,9 +174,9 @@ Partial Public Class Form1
 
                         If Mode1 = "y" Then
                             If (alfa < 1) Then
-                                Den = (Vt / Vl) ^ 2 * Sin(2 * rr) * Sin(2 * rao) + Sin(2 * rao) ^ 2 + Rw * Vw / R / Vl * Cos(rr) / Cos(rai)
+                                Den = (Vt / Vl) ^ 2 * Sin(2 * rr) * Sin(2 * rao) + Cos(2 * rao) ^ 2 + Rw * Vw / R / Vl * Cos(rr) / Cos(rai)
                                 beta = 4 / Den / Den * Rw * Vw * Cos(rr) * Cos(2 * rao) ^ 2   'tx12
-                                beta *= 0.2 * Cos(rai) / R / Vl / Cos(rai)
+                                beta *= 0.2 * Cos(rr) / R / Vl / Cos(rai)
                             Else
                                 beta = 0 'X0
                             End If
@@ -203,7 +206,7 @@ Partial Public Class Form1
                             beta0 = Asin(alfa)
                             rao = Asin(Sin(Abs(theta0)) * Vt / Vw)
                             If Mode1 = "y" Then
-                                Den = (Vt / Vl) ^ 2 * Sin(2 * beta0) * Sin(2 * rao) + Sin(2 * rao) ^ 2 + Rw * Vw / R / Vl * Cos(beta0) / Cos(theta0)
+                                Den = (Vt / Vl) ^ 2 * Sin(2 * beta0) * Sin(2 * rao) + Cos(2 * rao) ^ 2 + Rw * Vw / R / Vl * Cos(beta0) / Cos(theta0)
                                 beta = 4 / Den / Den * Rw * Vw * Cos(beta0) * Cos(2 * rao) ^ 2   'tx12
                                 beta = 0.2 * Cos(beta0) * beta / R / Vl / Cos(theta0)
                             Else
@@ -211,7 +214,7 @@ Partial Public Class Form1
                                 beta = Cos(beta0)
                             End If
                             beta = beta * halft / Sqrt(1 / Cos(theta0))
-                            j = CInt(L * ((1 / Cos(beta0)) - 1) * iWaveResolution)
+                            j = CInt(L * ((1 / Cos(theta0)) - 1) * iWaveResolution)
                             If j < iReceiveDataMax - iWavelength Then
                                 For i = 0 To iWavelength - 1
                                     ' Interference models read the source compressed by
@@ -235,7 +238,7 @@ Partial Public Class Form1
                             beta0 = Asin(alfa)
                             rao = Asin(Sin(Abs(theta0)) * Vt / Vw)
                             If Mode1 = "y" Then
-                                Den = (Vt / Vl) ^ 2 * Sin(2 * beta0) * Sin(2 * rao) + Sin(2 * rao) ^ 2 + Rw * Vw / R / Vl * Cos(beta0) / Cos(theta0)
+                                Den = (Vt / Vl) ^ 2 * Sin(2 * beta0) * Sin(2 * rao) + Cos(2 * rao) ^ 2 + Rw * Vw / R / Vl * Cos(beta0) / Cos(theta0)
                                 beta = 4 / Den / Den * Rw * Vw * Cos(beta0) * Cos(2 * rao) ^ 2   'tx12
                                 beta = 0.2 * Cos(beta0) * beta / R / Vl / Cos(theta0)
                             Else
@@ -269,7 +272,7 @@ Partial Public Class Form1
                                 rao = Asin(Sin(theta0) * Vt / Vw)
                                 If alfa < 1 Then
                                     If Mode1 = "y" Then
-                                        Den = (Vt / Vl) ^ 2 * Sin(2 * rr) * Sin(2 * rao) + Sin(2 * rao) ^ 2 + Rw * Vw / R / Vl * Cos(rr) / Cos(theta0)
+                                        Den = (Vt / Vl) ^ 2 * Sin(2 * rr) * Sin(2 * rao) + Cos(2 * rao) ^ 2 + Rw * Vw / R / Vl * Cos(rr) / Cos(theta0)
                                         beta = 4 / Den / Den * Rw * Vw * Cos(rr) * Cos(2 * rao) ^ 2                   'tx12
                                         beta *= 0.2 * Cos(rr) / R / Vl / Cos(theta0)
                                     Else
@@ -305,7 +308,7 @@ Partial Public Class Form1
                                 rao = Asin(Sin(theta0) * Vt / Vw)
                                 If alfa < 1 Then
                                     If Mode1 = "y" Then
-                                        Den = (Vt / Vl) ^ 2 * Sin(2 * rr) * Sin(2 * rao) + Sin(2 * rao) ^ 2 + Rw * Vw / R / Vl * Cos(rr) / Cos(theta0)
+                                        Den = (Vt / Vl) ^ 2 * Sin(2 * rr) * Sin(2 * rao) + Cos(2 * rao) ^ 2 + Rw * Vw / R / Vl * Cos(rr) / Cos(theta0)
                                         beta = 4 / Den / Den * Rw * Vw * Cos(rr) * Cos(2 * rao) ^ 2                   'tx12
                                         beta *= 0.2 * Cos(rr) / R / Vl / Cos(theta0)
                                     Else
@@ -337,7 +340,7 @@ Partial Public Class Form1
                                 rao = Asin(Sin(theta0) * Vt / Vw)
                                 If alfa < 1 Then
                                     If Mode1 = "y" Then
-                                        Den = (Vt / Vl) ^ 2 * Sin(2 * beta0) * Sin(2 * rao) + Sin(2 * rao) ^ 2 + Rw * Vw / R / Vl * Cos(beta0) / Cos(theta0)
+                                        Den = (Vt / Vl) ^ 2 * Sin(2 * beta0) * Sin(2 * rao) + Cos(2 * rao) ^ 2 + Rw * Vw / R / Vl * Cos(beta0) / Cos(theta0)
                                         beta = 4 / Den / Den * Rw * Vw * Cos(beta0) * Cos(2 * rao) ^ 2                   'tx12
                                         beta *= 0.2 * Cos(beta0) / R / Vl / Cos(theta0)
                                     Else
@@ -364,21 +367,22 @@ Partial Public Class Form1
             Case "Circle3DI"
                 For rai = t1 To t Step dT
                     If rai < Alpha2 And rai > -Alpha2 Then
+                        aTehta = Atan(Sqrt(D * D / 4 - (L * (Tan(rai) - Tan(t2))) ^ 2) / L)
                         For fai = t5 To t4 Step dist
-                            If fai < Alpha2 And fai > -Alpha2 Then
+                            If fai < Alpha2 And fai > -Alpha2 And fai < aTehta And fai > -aTehta Then
                                 theta0 = Acos(Cos(Abs(rai)) * Cos(Abs(fai)))
                                 alfa = theta * Sin(theta0)
                                 beta0 = Asin(alfa)
                                 rao = Asin(Sin(theta0) * Vt / Vw)
                                 If alfa < 1 Then
                                     If Mode1 = "y" Then
-                                        Den = (Vt / Vl) ^ 2 * Sin(2 * beta0) * Sin(2 * rao) + Sin(2 * rao) ^ 2 + Rw * Vw / R / Vl * Cos(beta0) / Cos(theta0)
+                                        Den = (Vt / Vl) ^ 2 * Sin(2 * beta0) * Sin(2 * rao) + Cos(2 * rao) ^ 2 + Rw * Vw / R / Vl * Cos(beta0) / Cos(theta0)
                                         beta = 4 / Den / Den * Rw * Vw * Cos(beta0) * Cos(2 * rao) ^ 2                   'tx12
                                         beta *= 0.2 * Cos(beta0) / R / Vl / Cos(theta0)
                                     Else
                                         beta = Cos(beta0)
                                     End If
-                                    beta = beta * t3 * halft * Cos(theta0)
+                                    beta = beta * t3 * halft / Cos(theta0)
                                     j = CInt(L * ((1 / (Cos(rai) * Cos(fai))) - 1) * iWaveResolution)
                                     If j < iReceiveDataMax - iWavelength Then
                                         For i = 0 To iWavelength - 1
@@ -397,13 +401,13 @@ Partial Public Class Form1
 
         End Select 'CalcWaveModechar
 
-        ' Adds earlier samples to each sample and divides by iXtalThickness. Running downward
-        ' means data(i - j) for j > 0 is still unmodified when it is read. j = 0 adds the sample
-        ' to itself. With iXtalThickness = 0 the division gives infinity or NaN.
+        ' Averages each sample with the iXtalThickness - 1 samples before it. Running downward
+        ' means data(i - j) for j > 0 is still unmodified when it is read. With iXtalThickness = 0
+        ' the division gives infinity or NaN.
         If Mode3 = "i" Then
             'Reflect Calc
             For i = iWavelength + k To 0 Step -1
-                For j = 0 To iXtalThickness
+                For j = 1 To iXtalThickness - 1
                     If i - j >= 0 Then data(i) = data(i) + data(i - j)
                 Next j
                 data(i) = data(i) / CSng(iXtalThickness)
@@ -441,13 +445,13 @@ Partial Public Class Form1
             maxDataNeg = Math.Min(data(i), maxDataNeg)
         Next i
 
-        ' Any other PeekMode leaves aMax at 0.
+        ' FULL is the larger of the two in size. Any other PeekMode leaves aMax at 0.
         If PeekMode = "NEG." Then
             aMax = maxDataNeg
         ElseIf PeekMode = "POS." Then
             aMax = maxDataPos
         ElseIf PeekMode = "FULL" Then
-            aMax = Math.Max(maxDataNeg, maxDataPos)
+            aMax = Math.Max(-maxDataNeg, maxDataPos)
         End If
 
         CalcReceiveWave = aMax

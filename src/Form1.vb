@@ -466,11 +466,11 @@ Partial Public Class Form1
         sin1 = VL / Vw * Math.Sin(AB)
         angB = Math.Asin(sin1)
         angT = Math.Asin(Math.Sin(AB) * VT / Vw)
-        Tll = Math.Pow((VT / VL), 2) * Math.Sin(2 * angB) * Math.Sin(2 * angT) + Math.Pow((Math.Sin(2 * angT)), 2) + Rw * Vw / R / VL * Math.Cos(angB) / Math.Cos(AB)
+        Tll = Math.Pow((VT / VL), 2) * Math.Sin(2 * angB) * Math.Sin(2 * angT) + Math.Pow((Math.Cos(2 * angT)), 2) + Rw * Vw / R / VL * Math.Cos(angB) / Math.Cos(AB)
         ' Tll is squared in the denominator, so a Tll of 0 gives an infinite result. R, VL and
         ' cos(AB) also divide the result.
         ans = 4.0# / Tll / Tll * Rw * Vw * Math.Cos(angB) * Math.Pow((Math.Cos(2 * angT)), 2)
-        ans *= Math.Cos(sin1) / R / VL / Math.Cos(AB)
+        ans *= Math.Cos(angB) / R / VL / Math.Cos(AB)
 
         calcTll = ans
 

@@ -23,9 +23,11 @@ Public Class Form1Tests
     End Function
 
     ' L = 30, D = 10, H = 0, the angle limit 90 degrees and K81 in water: the window's start values.
-    Private Shared Function Peak(f As Form1, mode As String, peekMode As String, Optional rw As Double = 1) As Double
-        Dim data(12000) As Double
-        Return f.CalcReceiveWave(mode, peekMode, 50, 50, 30, 10, 0, Math.PI / 2, 1500, rw, 3050, 1525, 6.2, CosWave(), data)
+    Private Shared Function Peak(f As Form1, mode As String, peekMode As String, Optional rw As Double = 1,
+                                 Optional vl As Double = 3050, Optional l As Double = 30, Optional data() As Double = Nothing,
+                                 Optional wave() As Double = Nothing) As Double
+        If data Is Nothing Then ReDim data(12000)
+        Return f.CalcReceiveWave(mode, peekMode, 50, 50, l, 10, 0, Math.PI / 2, 1500, rw, vl, 1525, 6.2, If(wave, CosWave()), data)
     End Function
 
     Private Shared Sub PressKey(box As TextBox, key As Keys)
@@ -87,10 +89,13 @@ Public Class Form1Tests
     End Sub
 
     <Fact>
-    Public Sub CalcTllAtNormalIncidenceIsFourTimesTheImpedanceRatio()
-        ' At AB = 0 every angle is 0, Tll = Rw Vw / (R VL) = 0.25 and the result is 4 / 0.25² × 1000 / 4000 = 16.
+    Public Sub CalcTllIsTheRoundTripTransmission()
         Using f As New Form1()
-            Assert.Equal(16, f.calcTll(0, 1000, 2000, 2, 1000, 1), 9)
+            ' Normal incidence, Z = 1000 and 4000: 4 × 1000 × 4000 / 5000² = 0.64.
+            Assert.Equal(0.64, f.calcTll(0, 1000, 2000, 2, 1000, 1), 9)
+            ' sin 0.6 in, sin 0.8 out and equal oblique impedances (1500 / 0.8 = 0.5625 × 2000 / 0.6) with no
+            ' shear: all passes, times cos of the refracted angle.
+            Assert.Equal(0.6, f.calcTll(Math.Asin(0.6), 0, 2000, 0.5625, 1500, 1), 9)
         End Using
     End Sub
 
@@ -103,13 +108,22 @@ Public Class Form1Tests
             ' A 1 - cos source never goes below zero; the difference ("d") makes it bipolar.
             Assert.Equal(0, Peak(f, "nnnCircle2D", "NEG."))
             Assert.Equal(circle2D, Peak(f, "nnnCircle2D", "FULL"))
+            ' FULL is the larger peak in size, here the inverted pulse's negative one.
+            Assert.Equal(circle2D, Peak(f, "nnnCircle2D", "FULL", wave:=CosWave().Select(Function(v) -v).ToArray()), 9)
             Assert.True(Peak(f, "ndnCircle2D", "NEG.") < 0)
-            ' Only the "y" formula weighs the medium's density.
+            ' Only the "y" formula weighs the medium's density; near the normal it scales by 0.2 × calcTll.
             Assert.Equal(circle2D, Peak(f, "nnnCircle2D", "POS.", 2))
             Assert.NotEqual(Peak(f, "ynnCircle2D", "POS."), Peak(f, "ynnCircle2D", "POS.", 2))
-            ' The thickness sum ("i") adds iXtalThickness + 1 samples and divides by iXtalThickness (10).
+            Dim tll = 0.2 * f.calcTll(0, 1525, 3050, 6.2, 1500, 1)
+            Assert.InRange(Peak(f, "ynnCircle2D", "POS.") / circle2D, tll * 0.95, tll * 1.05)
+            ' The thickness sum ("i") is the mean of iXtalThickness (10) samples.
             f.Button1.PerformClick()
-            Assert.InRange(Peak(f, "nniCircle2D", "POS.") / circle2D, 1.1, 1.2)
+            Dim plain(12000), thick(12000) As Double
+            Peak(f, "nnnCircle2D", "POS.", data:=plain)
+            Peak(f, "nniCircle2D", "POS.", data:=thick)
+            For i = 9 To 71
+                Assert.Equal(Enumerable.Range(i - 9, 10).Average(Function(n) plain(n)), thick(i), 9)
+            Next
         End Using
     End Sub
 
@@ -117,6 +131,35 @@ Public Class Form1Tests
     Public Sub Circle3DLiesInsideRect3D()
         Using f = NewForm()
             Assert.InRange(Peak(f, "nnnCircle3D", "POS."), 0.01, Peak(f, "nnnRect3D", "POS.") * 0.99)
+        End Using
+    End Sub
+
+    <Fact>
+    Public Sub EveryDelayedRayIsClearedAndNormalised()
+        ' At L = 10 the 3D corners and Rect2DI's rays arrive well after the 2D edge. A second run on the
+        ' same buffer, as the map does, must give the same peak, and it must be the wave's largest value.
+        Using f = NewForm()
+            For Each model In {"nnnRect3D", "nnnRect2DI"}
+                Dim data(12000) As Double
+                Dim first = Peak(f, model, "POS.", l:=10, data:=data)
+                Assert.Equal(first, Peak(f, model, "POS.", l:=10, data:=data))
+                Assert.Equal(first, data.Max())
+            Next
+        End Using
+    End Sub
+
+    <Fact>
+    Public Sub InterferenceModelsMatchTheirPlainModelsWhenRefractionMovesNoSample()
+        ' With Vl = 1200 cos(beta0) stays above 0.99, so no source sample moves and the "y" models
+        ' must agree ray by ray.
+        Using f = NewForm()
+            For Each pair In {({"ynnRect2D", "ynnRect2DI"}), ({"ynnCircle3D", "ynnCircle3DI"})}
+                Dim plain(12000), interference(12000) As Double
+                Peak(f, pair(0), "POS.", vl:=1200, data:=plain)
+                Peak(f, pair(1), "POS.", vl:=1200, data:=interference)
+                Assert.True(plain.Max() > 0)
+                Assert.True(plain.Zip(interference, Function(a, b) Math.Abs(a - b)).Max() < plain.Max() * 0.000001, pair(1))
+            Next
         End Using
     End Sub
 
