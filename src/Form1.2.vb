@@ -498,12 +498,11 @@ Partial Public Class Form1
         Next jx
         Data(0) = 0
         If Avefactor > 0 Then
-            ' Each output sums Avefactor + 1 samples, from jx down to jx - Avefactor, and divides
-            ' by Avefactor. For example, Avefactor = 2 sums 3 samples and halves them. The top
-            ' Avefactor - 1 samples keep only the difference.
+            ' Each output is the mean of Avefactor samples, from jx down to jx - Avefactor + 1. The
+            ' top Avefactor - 1 samples keep only the difference.
             For jx = iWaveLength - Avefactor To 0 Step -1
                 datAVE = 0
-                For i As Integer = 0 To Avefactor
+                For i As Integer = 0 To Avefactor - 1
                     jx2 = jx - i
                     If jx2 >= 0 Then datAVE += Data(jx2)
                 Next  'Avefactor
@@ -529,7 +528,7 @@ Partial Public Class Form1
             datAVE = 0
             For i As Integer = 0 To RCfactor - 1
                 jx2 = jx - i
-                If jx2 > 0 Then datAVE += Data(jx2)
+                If jx2 >= 0 Then datAVE += Data(jx2)
             Next  'RCfactor
 
             Data(jx) = datAVE / CSng(RCfactor)
@@ -616,6 +615,7 @@ Partial Public Class Form1
             End If
         Next i
         g.DrawString(" " & Char0, f1, Brushes.Black, Xstart, y0 - (Yheight / 2) + 2)
+        g.Dispose()
 
     End Sub
 

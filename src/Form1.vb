@@ -137,6 +137,7 @@ Partial Public Class Form1
             g.DrawLine(penRed1, X + 4, Y, X - 4, Y)
             g.DrawLine(penRed1, X, Y - 4, X, Y + 4)
         End If
+        g.Dispose()
 
     End Sub
 
@@ -319,6 +320,7 @@ Partial Public Class Form1
             g.DrawLine(penRed1, X + 4, Y, X - 4, Y)
             g.DrawLine(penRed1, X, Y - 4, X, Y + 4)
         End If
+        g.Dispose()
 
     End Sub
 
@@ -449,6 +451,7 @@ Partial Public Class Form1
             g.DrawLine(penRed1, X + 4, Y, X - 4, Y)
             g.DrawLine(penRed1, X, Y - 4, X, Y + 4)
         End If
+        g.Dispose()
 
     End Sub
 
