@@ -41,7 +41,7 @@ Partial Public Class Form1
     ''' inside this function iWavelength and iWaveResolution are the parameters, not the field and
     ''' the constant.
     ''' </summary>
-    Public Function CalcReceiveWave(ByVal Mode As String, ByVal PeekMode As String, ByVal iWaveLength As Integer, ByVal iWaveResolution As Integer, _
+    Public Function CalcReceiveWave(ByVal Mode As String, ByVal PeakMode As String, ByVal iWaveLength As Integer, ByVal iWaveResolution As Integer, _
                                     ByVal L As Double, ByVal D As Double, ByVal H As Double, ByVal Alimit As Double, _
                                     ByVal Vw As Double, ByVal Rw As Double, ByVal Vl As Double, ByVal Vt As Double, ByVal R As Double, _
                                     ByVal wave() As Double, ByVal data() As Double) As Double
@@ -58,7 +58,7 @@ Partial Public Class Form1
         Dim Mode4 As String
         Dim Den, Alpha2 As Double
         Dim dT As Double
-        Dim aTehta, aTehtal, aMax As Double
+        Dim aTheta, aTehtal, aMax As Double
 
 
         Mode1 = Mid(Mode, 1, 1)
@@ -298,10 +298,10 @@ Partial Public Class Form1
 
                 For rai = t1 To t Step dT
                     If rai < Alpha2 And rai > -Alpha2 Then
-                        aTehta = Atan(Sqrt(D * D / 4 - (L * (Tan(rai) - Tan(t2))) ^ 2) / L)
+                        aTheta = Atan(Sqrt(D * D / 4 - (L * (Tan(rai) - Tan(t2))) ^ 2) / L)
                         For fai = t5 To t4 Step dist
 
-                            If fai < Alpha2 And fai > -Alpha2 And fai < aTehta And fai > -aTehta Then
+                            If fai < Alpha2 And fai > -Alpha2 And fai < aTheta And fai > -aTheta Then
                                 theta0 = Acos(Cos(Abs(rai)) * Cos(Abs(fai)))
                                 alfa = theta * Sin(theta0)
                                 rr = Asin(alfa)
@@ -367,9 +367,9 @@ Partial Public Class Form1
             Case "Circle3DI"
                 For rai = t1 To t Step dT
                     If rai < Alpha2 And rai > -Alpha2 Then
-                        aTehta = Atan(Sqrt(D * D / 4 - (L * (Tan(rai) - Tan(t2))) ^ 2) / L)
+                        aTheta = Atan(Sqrt(D * D / 4 - (L * (Tan(rai) - Tan(t2))) ^ 2) / L)
                         For fai = t5 To t4 Step dist
-                            If fai < Alpha2 And fai > -Alpha2 And fai < aTehta And fai > -aTehta Then
+                            If fai < Alpha2 And fai > -Alpha2 And fai < aTheta And fai > -aTheta Then
                                 theta0 = Acos(Cos(Abs(rai)) * Cos(Abs(fai)))
                                 alfa = theta * Sin(theta0)
                                 beta0 = Asin(alfa)
@@ -445,12 +445,12 @@ Partial Public Class Form1
             maxDataNeg = Math.Min(data(i), maxDataNeg)
         Next i
 
-        ' FULL is the larger of the two in size. Any other PeekMode leaves aMax at 0.
-        If PeekMode = "NEG." Then
+        ' FULL is the larger of the two in size. Any other PeakMode leaves aMax at 0.
+        If PeakMode = "NEG." Then
             aMax = maxDataNeg
-        ElseIf PeekMode = "POS." Then
+        ElseIf PeakMode = "POS." Then
             aMax = maxDataPos
-        ElseIf PeekMode = "FULL" Then
+        ElseIf PeakMode = "FULL" Then
             aMax = Math.Max(-maxDataNeg, maxDataPos)
         End If
 
