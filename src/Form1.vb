@@ -178,10 +178,10 @@ Partial Public Class Form1
         g.DrawLine(Pens.SlateGray, Xstart, Ystart, Xstart, Ystart + Yheight)
         g.DrawLine(Pens.SlateGray, Xstart + Xwidth, Ystart, Xstart + Xwidth, Ystart + Yheight)
 
-        Dim X0, Xa, Xb As Single
-        ' X0 holds a vertical pixel position, the baseline that all depth rows are offset from.
-        X0 = Ystart + Yheight - Yheight * Yzero / Yscale
-        g.DrawLine(Pens.SlateGray, Xstart, X0, Xstart + Xwidth, X0)
+        Dim Y0, Xa, Xb As Single
+        ' Y0 is the baseline that all depth rows are offset from.
+        Y0 = Ystart + Yheight - Yheight * Yzero / Yscale
+        g.DrawLine(Pens.SlateGray, Xstart, Y0, Xstart + Xwidth, Y0)
         g.DrawLine(Pens.SlateGray, Xstart + Xzero, Ystart, Xstart + Xzero, Ystart + Yheight)
 
         YdataStep = Yheight / YdataNumber / 2
@@ -194,8 +194,8 @@ Partial Public Class Form1
                 Ax1 = Xa
                 ' Each scale line runs from a column's baseline back to the last row.
                 Bx1 = Xa + pS1DspSlope * (YdataNumber - 1)
-                Ay1 = X0
-                By1 = X0 - pS1DspSlopeY * (YdataNumber - 1)
+                Ay1 = Y0
+                By1 = Y0 - pS1DspSlopeY * (YdataNumber - 1)
                 If Ay1 >= Ystart - 0.2 And Ay1 <= Ystart + Yheight + 0.2 And By1 >= Ystart - 0.2 And By1 <= Ystart + Yheight + 0.2 Then
                     g.DrawLine(penGray1, Ax1, Ay1, Bx1, By1)
                 End If
@@ -207,7 +207,7 @@ Partial Public Class Form1
         Xa = Xstart
         Ax1 = Xa
         Bx1 = Xa + Xwidth
-        Ay1 = X0
+        Ay1 = Y0
         g.DrawLine(penGray1, Ax1, Ay1, Bx1, Ay1)
         Ay1 = Ay1 - pS1DspSlopeY * (YdataNumber - 1) / 2
         Ax1 = Ax1 + pS1DspSlope * (YdataNumber - 1) / 2
@@ -234,8 +234,8 @@ Partial Public Class Form1
                 End If
                 Ax1 = Xa + pS1DspSlope * j
                 Bx1 = Xa + pS1DspSlope * (j + 1)
-                Ay1 = X0 - Yheight * Py1 / Yscale - pS1DspSlopeY * j
-                By1 = X0 - Yheight * My1 / Yscale - pS1DspSlopeY * (j + 1)
+                Ay1 = Y0 - Yheight * Py1 / Yscale - pS1DspSlopeY * j
+                By1 = Y0 - Yheight * My1 / Yscale - pS1DspSlopeY * (j + 1)
                 If Ay1 > Ystart - 0.2 And Ay1 < Ystart + Yheight + 0.2 And By1 > Ystart - 0.2 And By1 < Ystart + Yheight + 0.2 Then
                     g.DrawLine(penBrack2, Ax1, Ay1, Bx1, By1)
                 End If
@@ -248,7 +248,7 @@ Partial Public Class Form1
         ' below. If the loop above ran no columns (Linhibit > XdataNumber - 1), j is still 0, so
         ' keep this block after that loop.
         If Not Hinhibit = 0 Then
-            Xa = X0 - pS1DspSlopeY * (YdataNumber - Hinhibit)
+            Xa = Y0 - pS1DspSlopeY * (YdataNumber - Hinhibit)
             ' The loop stops at XdataNumber - 2 because each step reads column i + 1. It starts at
             ' 0 regardless of Linhibit.
             For i = 0 To XdataNumber - 2
@@ -292,8 +292,8 @@ Partial Public Class Form1
         ' 20.
         Ax1 = Xa + pS1DspSlope * (Dia + YdataNumber - 1) / 2
         Bx1 = Xa + pS1DspSlope * (-1 * Dia + YdataNumber - 1) / 2
-        Ay1 = X0 - pS1DspSlopeY * (Dia + YdataNumber - 1) / 2
-        By1 = X0 - pS1DspSlopeY * (-1 * Dia + YdataNumber - 1) / 2
+        Ay1 = Y0 - pS1DspSlopeY * (Dia + YdataNumber - 1) / 2
+        By1 = Y0 - pS1DspSlopeY * (-1 * Dia + YdataNumber - 1) / 2
         g.DrawLine(penRedV, Ax1, Ay1, Bx1, By1)
 
         ' This adds sides and a top, turning the marker into a box of height pS1DspSlopeY * Dia.
@@ -311,8 +311,8 @@ Partial Public Class Form1
         Xa = Xstart + Xwidth * N / XdataNumber
         Ax1 = Xa
         Bx1 = Xa + pS1DspSlope * (YdataNumber - 1)
-        Ay1 = X0
-        By1 = X0 - pS1DspSlopeY * (YdataNumber - 1)
+        Ay1 = Y0
+        By1 = Y0 - pS1DspSlopeY * (YdataNumber - 1)
         g.DrawLine(penBluethV, Ax1, Ay1, Bx1, By1)
 
         '---主ディテクタ位置---'
@@ -358,9 +358,9 @@ Partial Public Class Form1
         g.DrawLine(Pens.SlateGray, Xstart, Ystart, Xstart, Ystart + Yheight)
         g.DrawLine(Pens.SlateGray, Xstart + Xwidth, Ystart, Xstart + Xwidth, Ystart + Yheight)
 
-        Dim X0, Xa, Xb As Single
-        X0 = Ystart + Yheight - Yheight * Yzero / Yscale
-        g.DrawLine(Pens.SlateGray, Xstart, X0, Xstart + Xwidth, X0)
+        Dim Y0, Xa, Xb As Single
+        Y0 = Ystart + Yheight - Yheight * Yzero / Yscale
+        g.DrawLine(Pens.SlateGray, Xstart, Y0, Xstart + Xwidth, Y0)
         g.DrawLine(Pens.SlateGray, Xstart + Xzero, Ystart, Xstart + Xzero, Ystart + Yheight)
 
         YdataStep = Yheight / YdataNumber / 2
@@ -372,8 +372,8 @@ Partial Public Class Form1
                 Xa = Xstart + Xwidth * i / XdataNumber
                 Ax1 = Xa
                 Bx1 = Xa + pS1DspSlope * (YdataNumber - 1)
-                Ay1 = X0
-                By1 = X0 - pS1DspSlopeY * (YdataNumber - 1)
+                Ay1 = Y0
+                By1 = Y0 - pS1DspSlopeY * (YdataNumber - 1)
                 If Ay1 >= Ystart - 0.2 And Ay1 <= Ystart + Yheight + 0.2 And By1 >= Ystart - 0.2 And By1 <= Ystart + Yheight + 0.2 Then
                     g.DrawLine(penGray1, Ax1, Ay1, Bx1, By1)
                 End If
@@ -383,7 +383,7 @@ Partial Public Class Form1
         Xa = Xstart
         Ax1 = Xa
         Bx1 = Xa + Xwidth
-        Ay1 = X0
+        Ay1 = Y0
         g.DrawLine(penGray1, Ax1, Ay1, Bx1, Ay1)
         Ay1 = Ay1 - pS1DspSlopeY * (YdataNumber - 1) / 2
         Ax1 = Ax1 + pS1DspSlope * (YdataNumber - 1) / 2
@@ -396,7 +396,7 @@ Partial Public Class Form1
         ' The loops are swapped here: each depth row is one trace running across the columns,
         ' lifted by its own depth offset.
         For j = 0 To YdataNumber - 1 - Hinhibit
-            Ay1 = X0 - pS1DspSlopeY * j
+            Ay1 = Y0 - pS1DspSlopeY * j
             ' The loop stops one column early because each segment reads column i + 1.
             For i = Linhibit To XdataNumber - 2
                 If DetMode = "POS." Then
@@ -424,8 +424,8 @@ Partial Public Class Form1
         Xa = Xstart
         Ax1 = Xa + pS1DspSlope * (Dia + YdataNumber - 1) / 2
         Bx1 = Xa + pS1DspSlope * (-1 * Dia + YdataNumber - 1) / 2
-        Ay1 = X0 - pS1DspSlopeY * (Dia + YdataNumber - 1) / 2
-        By1 = X0 - pS1DspSlopeY * (-1 * Dia + YdataNumber - 1) / 2
+        Ay1 = Y0 - pS1DspSlopeY * (Dia + YdataNumber - 1) / 2
+        By1 = Y0 - pS1DspSlopeY * (-1 * Dia + YdataNumber - 1) / 2
         g.DrawLine(penRedV, Ax1, Ay1, Bx1, By1)
 
         If RadioButton5.Checked Then
@@ -442,8 +442,8 @@ Partial Public Class Form1
         Xa = Xstart + Xwidth * N / XdataNumber
         Ax1 = Xa
         Bx1 = Xa + pS1DspSlope * (YdataNumber - 1)
-        Ay1 = X0
-        By1 = X0 - pS1DspSlopeY * (YdataNumber - 1)
+        Ay1 = Y0
+        By1 = Y0 - pS1DspSlopeY * (YdataNumber - 1)
         g.DrawLine(penBluethV, Ax1, Ay1, Bx1, By1)
 
         '---主ディテクタ位置---'
