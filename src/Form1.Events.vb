@@ -247,10 +247,10 @@ Partial Public Class Form1
 
         CalcOnePoints()
         iOnePoint = iCurrentReceiveDataNumber
-        iColumns = CInt(ValueOfTwoStrings(TextBox9.Text))
-        iRows = CInt(ValueOfTwoStrings(TextBox12.Text))
-        Lpitch = CSng(ValueOfTwoStrings(TextBox11.Text))
-        Hpitch = CSng(ValueOfTwoStrings(TextBox18.Text))
+        iColumns = ValueOfTwoStrings(TextBox9.Text)
+        iRows = ValueOfTwoStrings(TextBox12.Text)
+        Lpitch = ValueOfTwoStrings(TextBox11.Text)
+        Hpitch = ValueOfTwoStrings(TextBox18.Text)
         ReDim DataP(iRows, iColumns), DataN(iRows, iColumns)
         Dim wave(iReceiveDataMax) As Double
         For i = 0 To iColumns - 1
@@ -263,12 +263,12 @@ Partial Public Class Form1
         iCurrentReceiveDataNumber = iOnePoint
 
         ' The two rows of the graph area under the source and received waves.
-        Yheight = CSng((Me.Height - GroupBox1.Top - GroupBox1.Height - 42) / 3)
+        Yheight = (Me.Height - GroupBox1.Top - GroupBox1.Height - 42) / 3
         Ystart = GroupBox1.Top + GroupBox1.Height + 6 + Yheight
         Yheight = 2 * Yheight - 4
-        Yscale = CSng(20 / NumericUpDown1.Value)
-        Dia = CInt(ValueOfTwoStrings(TextBox2.Text) / Hpitch)
-        N = CSng(ValueOfTwoStrings(TextBox1.Text) / Lpitch - 1)
+        Yscale = 20 / NumericUpDown1.Value
+        Dia = ValueOfTwoStrings(TextBox2.Text) / Hpitch
+        N = ValueOfTwoStrings(TextBox1.Text) / Lpitch - 1
         If RadioButton1.Checked Then
             GraphWrite2D(ComboBox2.Text, 2, Ystart, Me.Width - 20, Yheight, iRows, iColumns, 0, 2, 0, Yscale, ValueOfTwoStrings(TextBox21.Text), _
                          Dia, N, ValueOfTwoStrings(TextBox19.Text), ValueOfTwoStrings(TextBox20.Text), DataP, DataN, MouseX, MouseY)

@@ -220,7 +220,7 @@ Partial Public Class Form1
                                     ' Interference models read the source compressed by
                                     ' cos(beta0). For i = 10 and cos(beta0) = 0.9 this reads
                                     ' wave(9). idx never exceeds i.
-                                    idx = CInt(CSng(i) * Cos(beta0))
+                                    idx = CInt(i * Cos(beta0))
                                     If idx < iWavelength Then data(i + j) += beta * wave(idx)
                                 Next i    'i ループ
                             End If
@@ -249,7 +249,7 @@ Partial Public Class Form1
                             j = CInt(L * ((1 / Cos(theta0)) - 1) * iWaveResolution)
                             If j < iReceiveDataMax - iWavelength Then
                                 For i = 0 To iWavelength - 1
-                                    idx = CInt(CSng(i) * Cos(beta0))
+                                    idx = CInt(i * Cos(beta0))
                                     If idx < iWavelength Then data(i + j) += beta * wave(idx)
                                 Next    'i ループ
                             End If
@@ -350,9 +350,7 @@ Partial Public Class Form1
                                     j = CInt(L * ((1 / (Cos(rai) * Cos(fai))) - 1) * iWaveResolution)
                                     If j < iReceiveDataMax - iWavelength Then
                                         For i = 0 To iWavelength - 1
-                                            ' Cos(Asin(alfa)) is cos(beta0), the same compression
-                                            ' as the 2D interference models.
-                                            idx = CInt(CSng(i) * Cos(Asin(alfa))) 'beta0
+                                            idx = CInt(i * Cos(beta0))
                                             If idx < iWavelength Then
                                                 data(i + j) += beta * wave(idx)
                                             End If
@@ -386,7 +384,7 @@ Partial Public Class Form1
                                     j = CInt(L * ((1 / (Cos(rai) * Cos(fai))) - 1) * iWaveResolution)
                                     If j < iReceiveDataMax - iWavelength Then
                                         For i = 0 To iWavelength - 1
-                                            idx = CInt(CSng(i) * Cos(Asin(alfa))) 'beta0
+                                            idx = CInt(i * Cos(beta0))
                                             If idx < iWavelength Then
                                                 data(i + j) += beta * wave(idx)
                                             End If    'k < iWaveLength
@@ -410,7 +408,7 @@ Partial Public Class Form1
                 For j = 1 To iXtalThickness - 1
                     If i - j >= 0 Then data(i) = data(i) + data(i - j)
                 Next j
-                data(i) = data(i) / CSng(iXtalThickness)
+                data(i) = data(i) / iXtalThickness
             Next i
 
         End If
@@ -419,7 +417,7 @@ Partial Public Class Form1
         ' for 50.
         If Mode2 = "d" Then
             For i = iWavelength + k To 1 Step -1
-                data(i) = CSng(iWaveResolution / 4) * (data(i) - data(i - 1))
+                data(i) = iWaveResolution / 4 * (data(i) - data(i - 1))
             Next i
             data(0) = 0
             For i = iWavelength + k To 1 Step -1
@@ -531,7 +529,7 @@ Partial Public Class Form1
                 If jx2 >= 0 Then datAVE += Data(jx2)
             Next  'RCfactor
 
-            Data(jx) = datAVE / CSng(RCfactor)
+            Data(jx) = datAVE / RCfactor
         Next jx
 
     End Sub

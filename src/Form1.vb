@@ -114,7 +114,7 @@ Partial Public Class Form1
             Next
         Next
         Dim dia1, dia2 As Single
-        Xa = CSng(Xstart + 0.1)
+        Xa = Xstart + 0.1
         Ax = Xa
         Bx = Xa + Xwidth
         ' The marker is centred on the middle of the plot height and is Dia rows tall. Example:
