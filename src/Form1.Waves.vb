@@ -462,7 +462,7 @@ Partial Public Class Form1
         ' one third of the height below GroupBox1.
         GraphWrite("CENTER", CSng(Me.Width / 2 - 6), GroupBox1.Top + GroupBox1.Height + 2, _
                     CSng(Me.Width / 2 - 12), CSng((Me.Height - GroupBox1.Top - GroupBox1.Height - 42) / 3), _
-                    0, iWavelength - 0, 0, 2, 0.0!, CSng(20 / NumericUpDown1.Value), "t0=L " & t, ReceiveWave)
+                    0, iWavelength, 0, 2, 0.0!, CSng(20 / NumericUpDown1.Value), "t0=L " & t, ReceiveWave)
     End Sub
 
     Public Sub DispSourceWave()
@@ -476,7 +476,7 @@ Partial Public Class Form1
 
         GraphWrite(sAlignment, 2, GroupBox1.Top + GroupBox1.Height + 2, _
                        CSng(Me.Width / 2 - 12), CSng((Me.Height - GroupBox1.Top - GroupBox1.Height - 42) / 3), _
-                       0, iWavelength - 0, 0, 2, 0.0!, 2.2!, "t0=0", SourceWave)
+                       0, iWavelength, 0, 2, 0.0!, 2.2!, "t0=0", SourceWave)
     End Sub
 
     ''' <summary>
