@@ -45,12 +45,12 @@ Partial Public Class Form1
                                     ByVal L As Double, ByVal D As Double, ByVal H As Double, ByVal Alimit As Double, _
                                     ByVal Vw As Double, ByVal Rw As Double, ByVal Vl As Double, ByVal Vt As Double, ByVal R As Double, _
                                     ByVal wave() As Double, ByVal data() As Double) As Double
-        Dim t, x, y, t1, t2, t3, t4, t5, w As Double
+        Dim t, x, t1, t2, t3, t4, t5 As Double
         Dim rr As Double
         Dim halft, dist As Double
         Dim alfa As Double
         Dim beta, beta0, theta, theta0, fai, rai, rao As Double
-        Dim distM, Tr As Double
+        Dim distM As Double
         Dim i, j, k, idx As Integer
         Dim Mode1 As String
         Dim Mode2 As String
@@ -58,7 +58,7 @@ Partial Public Class Form1
         Dim Mode4 As String
         Dim Den, Alpha2 As Double
         Dim dT As Double
-        Dim aTheta, aTehtal, aMax As Double
+        Dim aTheta, aMax As Double
 
 
         Mode1 = Mid(Mode, 1, 1)
@@ -550,13 +550,11 @@ Partial Public Class Form1
         Dim g As Graphics
         Dim g1 As SolidBrush
         Dim g2 As SolidBrush
-        Dim p1, p2 As Pen
-        Dim p, p0, p00, p5 As Pen
-        Dim p10, p11, p12, p13, p14, p15, p20 As Pen
+        Dim p0, p00, p5 As Pen
+        Dim p10, p11, p12, p20 As Pen
         Dim f1 As Font
         Dim i As Integer
 
-        Dim sw As Single
         Dim xx1, xx2, y0, y1, y2 As Single
 
         g = CreateGraphics()

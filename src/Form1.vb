@@ -37,7 +37,7 @@ Partial Public Class Form1
         g.DrawLine(Pens.SlateGray, Xstart, Ystart, Xstart, Ystart + Yheight)
         g.DrawLine(Pens.SlateGray, Xstart + Xwidth, Ystart, Xstart + Xwidth, Ystart + Yheight)
 
-        Dim Y0, Xa, Xb As Single
+        Dim Y0, Xa As Single
         ' Baseline pixel row, set Yzero / Yscale of the height up from the bottom. Example: Ystart
         ' = 10, Yheight = 200, Yzero = 0.5, Yscale = 2 gives 160.
         Y0 = Ystart + Yheight - Yheight * Yzero / Yscale
@@ -160,7 +160,7 @@ Partial Public Class Form1
 
         Dim i, j As Integer
         Dim YdataStep As Single
-        Dim Py1, Py2 As Single
+        Dim Py1 As Single
         Dim pS1DspSlope, pS1DspSlopeY As Single
         Dim bm As New SolidBrush(Color.White)
 
@@ -178,7 +178,7 @@ Partial Public Class Form1
         g.DrawLine(Pens.SlateGray, Xstart, Ystart, Xstart, Ystart + Yheight)
         g.DrawLine(Pens.SlateGray, Xstart + Xwidth, Ystart, Xstart + Xwidth, Ystart + Yheight)
 
-        Dim Y0, Xa, Xb As Single
+        Dim Y0, Xa As Single
         ' Y0 is the baseline that all depth rows are offset from.
         Y0 = Ystart + Yheight - Yheight * Yzero / Yscale
         g.DrawLine(Pens.SlateGray, Xstart, Y0, Xstart + Xwidth, Y0)
@@ -216,7 +216,7 @@ Partial Public Class Form1
         Ax1 = Ax1 + pS1DspSlope * (YdataNumber - 1) / 2
         g.DrawLine(penGray1, Ax1, Ay1, Bx1, Ay1)
 
-        Dim Mx, My1 As Single
+        Dim My1 As Single
         ' Each column is one trace drawn back along the depth rows. Amplitude lifts it upward,
         ' since screen Y decreases.
         For i = Linhibit To XdataNumber - 1
@@ -242,7 +242,7 @@ Partial Public Class Form1
             Next
         Next
 
-        Dim Ax2, Ay2, Bx2, By2 As Single
+        Dim Ax2, Ay2 As Single
         ' This block reads row j as left by the loop above: once that For loop finishes, j equals
         ' YdataNumber - Hinhibit, the first inhibited row, which matches the depth used for Xa
         ' below. If the loop above ran no columns (Linhibit > XdataNumber - 1), j is still 0, so
@@ -285,7 +285,6 @@ Partial Public Class Form1
         End If
 
         '-----主ディテクタ位置---Arrow1-----
-        Dim Ay3 As Single
         Xa = Xstart
         ' The aperture marker is centred on the middle row (YdataNumber - 1) / 2 and spans Dia
         ' rows along the depth axis. Example: YdataNumber = 51, Dia = 10 runs from row 30 to row
@@ -344,7 +343,7 @@ Partial Public Class Form1
         Dim i, j As Integer
         Dim YdataStep As Single
         Dim Ay2, By2 As Single
-        Dim Py1, Py2 As Single
+        Dim Py1 As Single
         Dim pS1DspSlope, pS1DspSlopeY As Single
         Dim bm As New SolidBrush(Color.White)
 
@@ -358,7 +357,7 @@ Partial Public Class Form1
         g.DrawLine(Pens.SlateGray, Xstart, Ystart, Xstart, Ystart + Yheight)
         g.DrawLine(Pens.SlateGray, Xstart + Xwidth, Ystart, Xstart + Xwidth, Ystart + Yheight)
 
-        Dim Y0, Xa, Xb As Single
+        Dim Y0, Xa As Single
         Y0 = Ystart + Yheight - Yheight * Yzero / Yscale
         g.DrawLine(Pens.SlateGray, Xstart, Y0, Xstart + Xwidth, Y0)
         g.DrawLine(Pens.SlateGray, Xstart + Xzero, Ystart, Xstart + Xzero, Ystart + Yheight)
@@ -392,7 +391,7 @@ Partial Public Class Form1
         Ax1 = Ax1 + pS1DspSlope * (YdataNumber - 1) / 2
         g.DrawLine(penGray1, Ax1, Ay1, Bx1, Ay1)
 
-        Dim Mx, My1 As Single
+        Dim My1 As Single
         ' The loops are swapped here: each depth row is one trace running across the columns,
         ' lifted by its own depth offset.
         For j = 0 To YdataNumber - 1 - Hinhibit
@@ -420,7 +419,6 @@ Partial Public Class Form1
         Next
 
         '-----主ディテクタ位置---Arrow1-----'
-        Dim Ay3 As Single
         Xa = Xstart
         Ax1 = Xa + pS1DspSlope * (Dia + YdataNumber - 1) / 2
         Bx1 = Xa + pS1DspSlope * (-1 * Dia + YdataNumber - 1) / 2
