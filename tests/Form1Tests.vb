@@ -23,11 +23,11 @@ Public Class Form1Tests
     End Function
 
     ' L = 30, D = 10, H = 0, the angle limit 90 degrees and K81 in water: the window's start values.
-    Private Shared Function Peak(f As Form1, mode As String, peekMode As String, Optional rw As Double = 1,
+    Private Shared Function Peak(f As Form1, mode As String, peakMode As String, Optional rw As Double = 1,
                                  Optional vl As Double = 3050, Optional l As Double = 30, Optional data() As Double = Nothing,
                                  Optional wave() As Double = Nothing) As Double
         If data Is Nothing Then ReDim data(12000)
-        Return f.CalcReceiveWave(mode, peekMode, 50, 50, l, 10, 0, Math.PI / 2, 1500, rw, vl, 1525, 6.2, If(wave, CosWave()), data)
+        Return f.CalcReceiveWave(mode, peakMode, 50, 50, l, 10, 0, Math.PI / 2, 1500, rw, vl, 1525, 6.2, If(wave, CosWave()), data)
     End Function
 
     Private Shared Sub PressKey(box As TextBox, key As Keys)
